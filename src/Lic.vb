@@ -258,7 +258,7 @@ Public Class Lic
             dsdata = GetValueDatasetXML(dsdata)
 
             Dim fs As FileStream
-            fs = System.IO.File.OpenWrite(license_file)
+            fs = System.IO.File.Create(license_file)
             Dim dsDataByte() As Byte
             dsDataByte = System.Text.Encoding.UTF8.GetBytes(dsdata)
             fs.Write(dsDataByte, 0, dsDataByte.Length)
