@@ -136,10 +136,16 @@ Public MustInherit Class Drive
     End Function
 
     ''' <summary>
-    ''' Types each phrase into the speech emulator and presses its button.
+    ''' Types each phrase into the speech emulator and presses its button, the emulator being the
+    ''' active window as a person's click makes it.
     ''' </summary>
     Protected Shared Function Say(ByVal ParamArray phrases() As String) As frmEmulate
         Dim emulator As frmEmulate = Application.OpenForms.OfType(Of frmEmulate)().Last()
+        emulator.Activate()
+        Dim until As Date = Date.Now.AddSeconds(3)
+        While Form.ActiveForm IsNot emulator And Date.Now < until
+            Wait(50)
+        End While
         For Each phrase As String In phrases
             emulator.txtPhrase.Text = phrase
             emulator.btnRecognize.PerformClick()
