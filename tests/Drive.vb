@@ -49,18 +49,25 @@ Public MustInherit Class Drive
     Private Shared Sub watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles watch.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If Not f.Modal OrElse Not f.Visible OrElse Not handled.Add(f) Then Continue For
-            Try
-                If f.GetType().Name = "MessageBoxForm" Then
-                    Messages.Add(CStr(Field(f, "msgbox_text")))
-                    f.DialogResult = If(answers.Count > 0 AndAlso TypeOf answers.Peek() Is DialogResult, answers.Dequeue(), DialogResult.OK)
-                Else
-                    CType(answers.Dequeue(), Action(Of Form))(f)
-                End If
-            Catch ex As Exception
-                If failure Is Nothing Then failure = ex
-                f.Close()
-            End Try
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(Field(f, "msgbox_text")))
+                f.DialogResult = If(answers.Count > 0 AndAlso TypeOf answers.Peek() Is DialogResult, answers.Dequeue(), DialogResult.OK)
+            Else
+                ' Run from the dialog's own loop, so that the timer goes on to answer the dialogs
+                ' this answer opens.
+                Dim reply As Action(Of Form) = CType(answers.Dequeue(), Action(Of Form))
+                f.BeginInvoke(New MethodInvoker(Sub() Respond(f, reply)))
+            End If
         Next
+    End Sub
+
+    Private Shared Sub Respond(ByVal f As Form, ByVal reply As Action(Of Form))
+        Try
+            reply(f)
+        Catch ex As Exception
+            If failure Is Nothing Then failure = ex
+            f.Close()
+        End Try
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -163,10 +170,10 @@ Public MustInherit Class Drive
     End Sub
 
     ''' <summary>
-    ''' Clicks with the X pointer (xdotool), then elsewhere, which closes a menu that the clicks
-    ''' opened and that holds the program until then.
+    ''' Clicks with the X pointer (xdotool) while the action runs, then elsewhere, which closes a
+    ''' menu that holds the program until then.
     ''' </summary>
-    Protected Shared Sub ClickThenCloseMenu(ByVal ParamArray clicks() As String)
+    Protected Shared Sub ClickThenCloseMenu(ByVal action As Action, ByVal ParamArray clicks() As String)
         Dim person As New Threading.Thread(Sub()
                                                For Each click As String In clicks.Concat({"mousemove 1 1 click 1"})
                                                    Threading.Thread.Sleep(700)
@@ -174,6 +181,7 @@ Public MustInherit Class Drive
                                                Next
                                            End Sub)
         person.Start()
+        action()
         While person.IsAlive
             Wait(50)
         End While
