@@ -10,7 +10,7 @@ Public Class CommandTests
     <Fact>
     Public Sub EditCommandsAddsChangesAndDeletesACommand()
         Dim f As frmMain = Start()
-        Dim added(), changed(), deleted() As String
+        Dim added() As String = Nothing, changed() As String = Nothing, deleted() As String = Nothing
         Answer(New Action(Of Form)(Sub(d)
                                        Dim dialog As frmCommand = CType(d, frmCommand)
                                        dialog.btnAdd.PerformClick()
@@ -61,7 +61,7 @@ Public Class CommandTests
     <Fact>
     Public Sub EditModesAddsAModeChangesItsDescriptionAndDeletesIt()
         Dim f As frmMain = Start()
-        Dim added, changed As String
+        Dim added As String = Nothing, changed As String = Nothing
         Dim modes() As String = Nothing
         Answer(New Action(Of Form)(Sub(d)
                                        CType(d, frmCommand).btnModeForm.PerformClick()
