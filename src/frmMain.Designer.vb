@@ -416,6 +416,7 @@ Partial Class frmMain
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Menu = Me.mnuMain
         Me.Name = "frmMain"
+        Me.ShowInTaskbar = False
         Me.Text = "Main"
         CType(Me.agentMain, System.ComponentModel.ISupportInitialize).EndInit()
         Me.grpAudio.ResumeLayout(False)

@@ -130,9 +130,6 @@ Public MustInherit Class Drive
         Next
         File.Delete(Path.Combine(Application.StartupPath, clsGrammar.COMMANDMODE_DATA_FILENAME))
         Dim f As New frmMain
-        ' Load hides the form from the taskbar; on Mono that recreates the window and runs Load a
-        ' second time within the first, unless the form is already hidden from it.
-        f.ShowInTaskbar = False
         Try
             f.Show()
         Catch ex As NullReferenceException When f.IsDisposed
