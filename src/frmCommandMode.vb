@@ -36,7 +36,7 @@ Public Class frmCommandMode
                 Me.btnSave.Enabled = True
                 Me.btnDelete.Enabled = True
                 Me.btnClear.Enabled = True
-                Me.txtModeName.ReadOnly = False
+                Me.txtModeName.ReadOnly = True
                 Me.txtDesc.ReadOnly = False
             Case SaveType.None
                 Me.btnAdd.Enabled = True
@@ -149,7 +149,7 @@ Public Class frmCommandMode
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
         If SaveMode = SaveType.Update Then
-            frmMain.ChangeCommandModeInfo(Me.txtModeName.Text, Me.txtDesc.Text)
+            frmMain.ChangeCommandModeInfo(Me.lstCommandModes.SelectedValue, Me.txtDesc.Text)
         ElseIf SaveMode = SaveType.Add Then
             frmMain.AddCommandMode(Me.txtModeName.Text, Me.txtDesc.Text)
         End If

@@ -75,6 +75,7 @@ Public Class CommandTests
                                        dialog.btnSave.PerformClick()
                                        frmMain.SetCommandModeInfo("Notes", added)
                                        dialog.lstCommandModes.SelectedIndex = 1
+                                       dialog.txtModeName.Text = "Memo"
                                        dialog.txtDesc.Text = "Writing notes"
                                        dialog.btnSave.PerformClick()
                                        frmMain.SetCommandModeInfo("Notes", changed)
