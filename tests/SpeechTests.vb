@@ -30,6 +30,8 @@ Public Class SpeechTests
         Assert.Equal("hello world ", Say("hello world").txtPhrase.Text)
         Assert.Equal("1", f.lblAccuracy.Text)
         Assert.Contains("genie thinks: hello world ", Output.ToString())
+        ' The plus is sent as itself, not as Shift for the next key; Mono types no plus.
+        Assert.EndsWith("y ", Say("x+y").txtPhrase.Text)
     End Sub
 
     <Fact>
@@ -59,6 +61,8 @@ Public Class SpeechTests
         Assert.Equal("SubCommand", Mode(f))
         Assert.Equal("Notes", Field(f, "current_command_mode"))
         Assert.Contains("genie speaks: You are currently using Notes mode.", Output.ToString())
+        Say("change speech mode", "dictation mode", "stop speech")
+        Assert.Equal("", Say("alphanumeric mode").txtPhrase.Text)
     End Sub
 
     <Fact>
@@ -102,10 +106,13 @@ Public Class SpeechTests
         Dim marker As String = Path.Combine(Path.GetTempPath(), "recappln-command-ran")
         File.Delete(marker)
         frmMain.AddCommand("make note", "keydn*X,keyup*X,", "Notes", "touch " & marker)
+        frmMain.AddCommand("take  memo", "keydn*X,keyup*X,", "Notes", "")
         Dim emulator As frmEmulate = Say("start speech", "change speech mode", "Notes", "make note")
         Wait(500)
         Assert.True(File.Exists(marker))
         Assert.Equal("x", emulator.txtPhrase.Text)
+        ' Heard with one space where it was stored with two, the phrase finds no command.
+        Assert.Equal("", Say("take memo").txtPhrase.Text)
     End Sub
 
     <Fact>
