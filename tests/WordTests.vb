@@ -32,6 +32,18 @@ Public Class WordTests
     End Sub
 
     <Fact>
+    Public Sub AlphanumericEnterAndBackspaceReachWordAsKeysNotAsText()
+        Dim f As frmMain = Start()
+        Dim file As String = Letter("Dear Sir,")
+        Open(f, file)
+        f.mnuAlphaNum.PerformClick()
+        Say("bravo", "enter", "backspace")
+        Answer(DialogResult.Yes)
+        f.mnuCloseWord.PerformClick()
+        Assert.Equal("Dear Sir,b " & vbCr & " ", IO.File.ReadAllText(file))
+    End Sub
+
+    <Fact>
     Public Sub TrainFromWordHandsTheCleanedParagraphsToUserTraining()
         Dim f As frmMain = Start()
         f.mnuTrainFromWordDoc.PerformClick()
@@ -47,8 +59,11 @@ Public Class WordTests
         Dim file As String = Letter("Dear Sir,")
         Open(f, file)
         Say("start speech", "hello")
+        Dim word As Object = Field(f, "g_wApp")
+        word.Documents.Add()
         f.mnuExit.PerformClick()
         Assert.True(f.IsDisposed)
+        Assert.Equal(1, word.Documents.Count)
         Assert.Equal("Dear Sir,", IO.File.ReadAllText(file))
         Assert.DoesNotContain(Messages, Function(m) m.Contains("save"))
         Assert.Null(Field(f, "g_recoContext"))
