@@ -184,6 +184,7 @@ Public Class frmCommand
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        i = 0
         Timer1.Enabled = True
     End Sub
 
@@ -246,6 +247,7 @@ Public Class frmCommand
 
         objfrm = New frmCommandMode
         objdialog = objfrm.ShowDialog()
+        objfrm.Dispose()
 
         ' Modes are reloaded whatever the dialog result, since the mode list may have changed.
         LoadDropDown()
