@@ -204,7 +204,7 @@ Public Class frmCommand
         Dim objds As DataSet
         objcol = objdt.Columns.Add("ModeName")
         objdt.PrimaryKey = New DataColumn() {objcol}
-        objds = frmMain.ReadModeData("CommandMode")
+        objds = frmMain.ReadModeData(clsGrammar.COMMANDMODE_NAME)
 
 
         Dim objdr As DataRow

@@ -99,7 +99,7 @@ Public Class frmCommandMode
         Dim dt As DataTable
         Dim dr As DataRow
 
-        ds = frmMain.ReadModeData("CommandMode")
+        ds = frmMain.ReadModeData(clsGrammar.COMMANDMODE_NAME)
 
         ' Each table in the returned DataSet is one mode, and its table name is the mode name.
         For Each dt In ds.Tables
