@@ -5,7 +5,6 @@
 ''' </summary>
 Public Class frmEmulate
     Public frm_recoContext As SpeechLib.SpSharedRecoContext
-    Public frm_recoContext_Control As SpeechLib.SpSharedRecoContext
 
     Private Sub btnRecognize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRecognize.Click
         Dim phrase As String = Me.txtPhrase.Text
