@@ -171,7 +171,7 @@ Public Class frmCommand
 
         If i >= emulation_interval Then
             If txtKeyStrokes.Text.Trim <> "" Then
-                Call frmMain.SendKeyStrokes_2(txtKeyStrokes.Text.Trim)
+                Call frmMain.ReplayKeyStrokes(txtKeyStrokes.Text.Trim)
             End If
             i = 0
             Timer1.Enabled = False

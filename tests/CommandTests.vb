@@ -41,7 +41,7 @@ Public Class CommandTests
                                        Dim dialog As frmCommand = CType(d, frmCommand)
                                        dialog.btnAdd.PerformClick()
                                        dialog.txtKeyStrokes.Focus()
-                                       frmMain.SendKeyStrokes_2("keydn*B,keyup*B,")
+                                       frmMain.ReplayKeyStrokes("keydn*B,keyup*B,")
                                        Wait(500)
                                        recorded = dialog.txtKeyStrokes.Text
                                        dialog.txtPhrase.Focus()

@@ -9,7 +9,7 @@ Public Class KeystrokeTests
         window.Show()
         Wait(500)
         box.Focus()
-        frmMain.SendKeyStrokes_2("keydn*ShiftKey,keydn*A,keyup*A,keyup*ShiftKey,keydn*NoSuchKey,keyup*NoSuchKey,Dummy Command,keydn*D1,keyup*D1,")
+        frmMain.ReplayKeyStrokes("keydn*ShiftKey,keydn*A,keyup*A,keyup*ShiftKey,keydn*NoSuchKey,keyup*NoSuchKey,Dummy Command,keydn*D1,keyup*D1,")
         Wait(500)
         Assert.Equal("A1", box.Text)
     End Sub
